@@ -88,4 +88,13 @@ Module BinaryFileIO
         End Try
     End Function
 
+    ' ****************************************************************
+    ' Method: GetBinaryPath
+    ' The settings file in the Data folder beside the executable, where LogKit keeps App.log.
+    ' ****************************************************************
+    Private Function GetBinaryPath() As String
+        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
+        Return System.IO.Path.Combine(path, "Data", "FHPsetting.dat")
+    End Function
+
 End Module

@@ -14,6 +14,19 @@ Public Class Canvas
     Private _PicGra As Graphics
     Private _Changed As Boolean
     Private _BkColor As Color
+    Public Sub New(ByRef PicBox As PictureBox)
+        Try
+            _PicBox = PicBox
+            SprList = New List(Of Sprite)
+            Rect = New Rectangle(0, 0, _PicBox.Width, _PicBox.Height)
+            Back = New Bitmap(_PicBox.Width, _PicBox.Height)
+            ' _PicGra draws into the box's own image, so the frame stays after the box repaints.
+            _PicBox.Image = New Bitmap(_PicBox.Width, _PicBox.Height)
+            _PicGra = Graphics.FromImage(_PicBox.Image)
+        Catch ex As Exception
+            LogKit.Write(System.Reflection.MethodBase.GetCurrentMethod, ex.Message)
+        End Try
+    End Sub
     Public Property BackColor() As System.Drawing.Color
         Get
             Return _BkColor

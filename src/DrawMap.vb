@@ -68,11 +68,10 @@ Partial Public Class DrawMap : Inherits Sprite
             End If
             UndoIdx += 1
 
-            ' Drops entries past the undo position. Example: 10 points with Index 4 are cut to 4,
-            ' and the new point lands at index 4.
-            If UndoIdx > 1 AndAlso UndoIdx < Plist.Count - 1 Then
-                Plist = Plist.GetRange(0, UndoIdx - 1)
-                UndoIdx -= 1
+            ' Drops entries past the undo position. Example: 10 points with Index 4 are cut to 5,
+            ' and the new point lands at index 5.
+            If UndoIdx < Plist.Count Then
+                Plist = Plist.GetRange(0, UndoIdx)
             End If
             LastPoint.X = DX
             LastPoint.Y = DY
@@ -96,6 +95,17 @@ Partial Public Class DrawMap : Inherits Sprite
                 If Not Plist(i).StartFlg Then DrawLine(LastPoint, Plist(i).Point)
                 LastPoint = Plist(i).Point
             Next
+        Catch ex As Exception
+            LogKit.Write(System.Reflection.MethodBase.GetCurrentMethod, ex.Message)
+        End Try
+    End Sub
+
+    Public Overrides Sub Dispose()
+        Try
+            ' Only the points and the canvas are emptied. The map stays usable for new strokes.
+            Plist.Clear()
+            UndoIdx = -1
+            Clear()
         Catch ex As Exception
             LogKit.Write(System.Reflection.MethodBase.GetCurrentMethod, ex.Message)
         End Try

@@ -448,4 +448,26 @@ Public Class EventComand
             LogKit.Write(System.Reflection.MethodBase.GetCurrentMethod, ex.Message)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Shows the picture at the first node and moves it through the others, then copies the
+    ''' commands to the clipboard behind their four-byte length.
+    ''' </summary>
+    Public Shared Sub MakeComand(ByVal NodeBox As List(Of Node))
+        Try
+            ByList = New List(Of Byte)(New Byte() {0, 0, 0, 0})
+            ' No variable holds a value yet, so the first variable operation sets it.
+            PreP = New Point(-9999, -9999)
+            PreX = -9999
+            PreY = -9999
+            MakeShowPicture(NodeBox(0))
+            For i As Integer = 1 To NodeBox.Count - 1
+                DivCommand(NodeBox(i - 1), NodeBox(i))
+            Next
+            SetHead(ByList.Count - 4)
+            SetClipboard(ByList.ToArray)
+        Catch ex As Exception
+            LogKit.Write(System.Reflection.MethodBase.GetCurrentMethod, ex.Message)
+        End Try
+    End Sub
 End Class

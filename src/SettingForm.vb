@@ -181,6 +181,62 @@ Public Class SettingForm
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Builds the preview in PBox with the layers of the main canvas: background, guide, sample
+    ''' stroke and nodes.
+    ''' </summary>
+    Private Sub SetCanvas()
+        Try
+            Canv = New Canvas(PBox)
+
+            Pano = New Sprite
+            Canv.Add(Pano)
+            Pano.Bitmap = New Bitmap(PBox.Width, PBox.Height)
+            Pano.Z = 10
+
+            PGrd = New Sprite
+            Canv.Add(PGrd)
+            PGrd.Bitmap = New Bitmap(PBox.Width, PBox.Height)
+            PGrd.Z = 15
+
+            Dmap = New Sprite
+            Canv.Add(Dmap)
+            Dmap.Bitmap = New Bitmap(PBox.Width, PBox.Height)
+            Dmap.Z = 30
+
+            Nmap = New NodeMap
+            Canv.Add(Nmap)
+            Nmap.Bitmap = New Bitmap(PBox.Width, PBox.Height)
+            Nmap.Z = 40
+
+            ' The nodes are made from points one pixel apart across the preview, NodePos down.
+            DPlist = New List(Of DrawMap.DrawP)
+            For x As Integer = 0 To PBox.Width
+                Dim dp As New DrawMap.DrawP
+                dp.Point = New Point(x, NodePos)
+                DPlist.Add(dp)
+            Next
+            numNode_ValueChanged(numNode, EventArgs.Empty)
+        Catch ex As Exception
+            Dim thisMethod As System.Reflection.MethodBase
+            thisMethod = System.Reflection.MethodBase.GetCurrentMethod()
+            LogKit.Write(thisMethod, ex.Message)
+        End Try
+    End Sub
+
+    Private Sub numNode_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            If Canv Is Nothing Then Exit Sub
+            Nmap.Interval = numNode.Value
+            Nmap.CreateNodes(DPlist)
+            Rewrite()
+        Catch ex As Exception
+            Dim thisMethod As System.Reflection.MethodBase
+            thisMethod = System.Reflection.MethodBase.GetCurrentMethod()
+            LogKit.Write(thisMethod, ex.Message)
+        End Try
+    End Sub
+
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
             Canv.Update()

@@ -121,7 +121,7 @@ Public Class UndoRedo
         End Try
     End Sub
     Public Shared Function CanUndo() As Boolean
-
+        Return UndoIdx >= 1
     End Function
 
     Public Shared Sub Dispose()
@@ -141,7 +141,7 @@ Public Class UndoRedo
         End Try
     End Sub
     Public Shared Function CanRedo() As Boolean
-
+        Return UndoIdx < DmapIdxs.Count - 1
     End Function
 
 End Class
