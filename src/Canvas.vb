@@ -14,11 +14,10 @@ Public Class Canvas
     Private _PicGra As Graphics
     Private _Changed As Boolean
     Private _BkColor As Color
-    Public Sub New(ByRef PicBox As PictureBox)
+    Public Sub New(ByVal PicBox As PictureBox)
         Try
             _PicBox = PicBox
             SprList = New List(Of Sprite)
-            Rect = New Rectangle(0, 0, _PicBox.Width, _PicBox.Height)
             Back = New Bitmap(_PicBox.Width, _PicBox.Height)
             ' _PicGra draws into the box's own image, so the frame stays after the box repaints.
             _PicBox.Image = New Bitmap(_PicBox.Width, _PicBox.Height)
