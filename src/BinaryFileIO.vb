@@ -83,6 +83,7 @@ Module BinaryFileIO
             Dim mb1 As System.Reflection.MethodBase = _
                 System.Reflection.MethodBase.GetCurrentMethod
             LogKit.Write(mb1, ex.Message)
+            If binread IsNot Nothing Then binread.Close()
             ' This is Nothing for any failure up to and including Deserialize.
             Return theObject
         End Try

@@ -416,8 +416,9 @@ Public Class EventComand
 
     ''' <summary>
     ''' Splits a move into one timed move of time\6, followed by zero-duration steps for the
-    ''' remainder. Example: time 20 gives a move at rate 18/20 with duration 3 and a wait of 3, then
-    ''' steps at 19/20 and 20/20.
+    ''' remainder whenever there is one, so the last step ends at the node. Example: time 20 gives a
+    ''' move at rate 18/20 with duration 3 and a wait of 3, then steps at 19/20 and 20/20; time 4
+    ''' gives a move of 0 at rate 0, then steps at 1/4 to 4/4.
     ''' </summary>
     Private Shared Sub DivCommand(ByRef PreN As Node, ByRef NewN As Node)
         Try
@@ -437,7 +438,7 @@ Public Class EventComand
             rate = (Minute * 6) / time
             MakeMovePicture(PreN, NewN, Minute, rate)
             MakeWait(Minute)
-            If Minute * Sec > 0 Then
+            If Sec > 0 Then
                 For i = 1 To Sec
                     rate = (Minute * 6 + i) / time
                     MakeMovePicture(PreN, NewN, 0, rate)

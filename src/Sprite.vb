@@ -325,7 +325,9 @@ Public Class Sprite
         Try
 
             _FileName = String.Empty
-            ' With the file name and bitmap both cleared, Update returns at once.
+            ' With the file names and bitmap all cleared, Update returns at once, and the next
+            ' Filename reads its file again, even the one that was loaded last.
+            _FilenameB = String.Empty
             If _Bitmap IsNot Nothing Then _Bitmap.Dispose()
             _Bitmap = Nothing
 

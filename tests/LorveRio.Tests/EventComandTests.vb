@@ -7,7 +7,7 @@ Imports System.Linq
 ''' </summary>
 Public Class EventComandTests
 
-    Private Shared Function Commands(ByVal type As Boolean, ByVal ParamArray pts() As Point) As Byte()
+    Private Shared Function Commands(ByVal type As Boolean, ByVal speed As Integer, ByVal ParamArray pts() As Point) As Byte()
         Dim box As New PictureBox With {.Width = 640, .Height = 480}
         Dim dmap As New DrawMap()
         dmap.Viewport(box)
@@ -18,7 +18,7 @@ Public Class EventComandTests
             dmap.Draw(p)
         Next
         Dim nmap As New NodeMap With {.Eleft = 160, .Etop = 120, .Interval = 30, .Filename = "ボール",
-                                      .Number = 1, .Zoom = 100, .Speed = 120, .Type = type, .VX = 1, .VY = 2}
+                                      .Number = 1, .Zoom = 100, .Speed = speed, .Type = type, .VX = 1, .VY = 2}
         nmap.Viewport(box)
         nmap.Bitmap = New Bitmap(640, 480)
         nmap.CreateNodes(dmap.PointList)
@@ -35,7 +35,7 @@ Public Class EventComandTests
 
     <Fact>
     Public Sub ShowsThePictureAtTheFirstNodeThenMovesAndWaitsBehindTheLength()
-        Dim bytes() As Byte = Commands(False, New Point(170, 130), New Point(230, 130))
+        Dim bytes() As Byte = Commands(False, 120, New Point(170, 130), New Point(230, 130))
         Dim name() As Byte = Text.Encoding.GetEncoding(932).GetBytes("ボール")
         Dim expected As New List(Of Byte)({52, 0, 0, 0, &HD6, &H66, 0, CByte(name.Length)})
         expected.AddRange(name)
@@ -50,7 +50,7 @@ Public Class EventComandTests
     <Fact>
     Public Sub ARemainderOfTheTimeBecomesOneStepAFrame()
         ' a distance of 70 takes 35 frames: a move of 5 to 30/35 of the way, then 5 steps of 0
-        Dim bytes() As Byte = Commands(False, New Point(170, 130), New Point(240, 130))
+        Dim bytes() As Byte = Commands(False, 120, New Point(170, 130), New Point(240, 130))
         Dim moves() As Integer = Starts(bytes, &HD6, &H70, 0, 0, &H10)
         Assert.Equal({70, 72, 74, 76, 78, 80}, moves.Select(Function(i) CInt(bytes(i + 7))).ToArray())
         Assert.Equal({5, 0, 0, 0, 0, 0}, moves.Select(Function(i) CInt(bytes(i + 19))).ToArray())
@@ -59,8 +59,16 @@ Public Class EventComandTests
     End Sub
 
     <Fact>
+    Public Sub AMoveOfUnderSixFramesStillEndsAtItsNode()
+        ' at speed 480 a distance of 31 takes 4 frames: a move of 0 at the start, then 4 steps
+        Dim bytes() As Byte = Commands(False, 480, New Point(170, 130), New Point(201, 130))
+        Dim moves() As Integer = Starts(bytes, &HD6, &H70, 0, 0, &H10)
+        Assert.Equal(41, CInt(bytes(moves(moves.Length - 1) + 7)))
+    End Sub
+
+    <Fact>
     Public Sub VariablesAreSetFirstThenChangedOnlyByTheirDifference()
-        Dim bytes() As Byte = Commands(True, New Point(170, 130), New Point(230, 130), New Point(290, 130))
+        Dim bytes() As Byte = Commands(True, 120, New Point(170, 130), New Point(230, 130), New Point(290, 130))
         Dim vars() As Integer = Starts(bytes, &HCF, &H6C, 0, 0, 7, 0)
         ' (variable, 0 set or 1 add, value)
         Assert.Equal({"1 0 10", "2 0 10", "1 1 60", "1 1 60"}, vars.Select(Function(i) bytes(i + 6) & " " & bytes(i + 8) & " " & bytes(i + 10)).ToArray())

@@ -90,6 +90,21 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub AFileThatFailsToLoadDropsThePictureAndTheOneBeforeItLoadsAgain()
+        Dim good As String = Picture("ball.png", 40, 30)
+        Dim bad As String = Path.Combine(Path.GetDirectoryName(good), "text.png")
+        File.WriteAllText(bad, "text")
+        Dim spr As New Sprite()
+        spr.Viewport(New PictureBox())
+        spr.Filename = good
+        Answer(DialogResult.OK)
+        spr.Filename = bad
+        Assert.Null(spr.Bitmap)
+        spr.Filename = good
+        Assert.Equal(Color.Green.ToArgb, spr.Bitmap.GetPixel(20, 15).ToArgb)
+    End Sub
+
+    <Fact>
     Public Sub SettingsReadBackAndAValueOutOfRangeStaysAtItsDefault()
         Directory.CreateDirectory(DataDir)
         FHPsetting.Initialize()
@@ -104,6 +119,20 @@ Public Class RuleTests
         Assert.Equal(24, FHPsetting.GaidWidth)
         Assert.Equal("ball.png", FHPsetting.PictureName)
         Assert.Equal(1, FHPsetting.PictureNumber)
+        FHPsetting.Initialize()
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreadableSettingsFileGivesTheDefaultsAndIsSavedOver()
+        Directory.CreateDirectory(DataDir)
+        File.WriteAllText(Path.Combine(DataDir, "FHPsetting.dat"), "garbage")
+        FHPsetting.GaidUse = False
+        FHPsetting.Load()
+        Assert.True(FHPsetting.GaidUse)
+        FHPsetting.GaidUse = False
+        FHPsetting.Save()
+        FHPsetting.Load()
+        Assert.False(FHPsetting.GaidUse)
         FHPsetting.Initialize()
     End Sub
 
