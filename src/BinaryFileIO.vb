@@ -22,14 +22,15 @@ Module BinaryFileIO
 
             Dim binoutput As Byte() = Nothing
 
-            ' FileMode.Create replaces any existing file, so each save fully overwrites the
-            ' previous contents.
-            binwrite = New BinaryWriter(File.Open(binfile, FileMode.Create), Encoding.Unicode)
-
             ' Write object to memory
             memstream = New MemoryStream()
             Dim bform As New BinaryFormatter()
             bform.Serialize(memstream, theObject)
+
+            ' FileMode.Create replaces any existing file, so each save fully overwrites the
+            ' previous contents. It is opened only once the object has serialized, so a failed
+            ' save leaves the previous file as it was.
+            binwrite = New BinaryWriter(File.Open(binfile, FileMode.Create), Encoding.Unicode)
 
             ' Write object to disk
             binwrite.Write(memstream.ToArray())

@@ -79,8 +79,10 @@ Public Class Canvas
             _PicBox.Width = Width
             _PicBox.Height = Height
             ' The Graphics and the back buffer are recreated, because the old ones keep the old
-            ' dimensions.
+            ' dimensions. The old ones are released first.
+            _PicGra.Dispose()
             _PicGra = _PicBox.CreateGraphics
+            Back.Dispose()
             Back = New Bitmap(_PicBox.Width, _PicBox.Height)
             _Changed = True
         Catch ex As Exception

@@ -47,8 +47,10 @@ Partial Public Class DrawMap : Inherits Sprite
                 Dim Bitmap As New Bitmap(_Viewport.Width, _Viewport.Height)
                 Dim ImgGra As Graphics = Graphics.FromImage(Bitmap)
                 ImgGra.DrawImage(_Bitmap, 0, 0)
+                _PicGra.Dispose()
+                _Bitmap.Dispose()
                 _Bitmap = Bitmap
-                ImgGra.Dispose()
+                _PicGra = ImgGra
             End If
         Catch ex As Exception
             LogKit.Write(System.Reflection.MethodBase.GetCurrentMethod, ex.Message)

@@ -617,9 +617,11 @@ Public Class MainForm
     Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
         Try
             If Pict Is Nothing Then Exit Sub
-            ' This runs for any button, while MouseDown acts on the left button only.
+            ' This runs for any button, while MouseDown acts on the left button only, so the tools
+            ' below act on a left release alone.
             Pict.MouseUp()
             Nmap.MouseUp()
+            If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
             ' The line is committed to Dmap only on release, after the dotted preview is cleared.
             If Mode = 2 Then
                 Prev.Clear()

@@ -256,8 +256,10 @@ Public Class NodeMap
                 Dim bmp As New Bitmap(Me._Viewport.Width, Me._Viewport.Height)
                 Dim g As Graphics = Graphics.FromImage(bmp)
                 g.DrawImage(_Bitmap, 0, 0)
+                _PicGra.Dispose()
+                _Bitmap.Dispose()
                 _Bitmap = bmp
-                g.Dispose()
+                _PicGra = g
             End If
 
             ' The flag is cleared before drawing. Anything that sets it during Draw triggers

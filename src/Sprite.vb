@@ -99,6 +99,7 @@ Public Class Sprite
                 Call Dispose()
             Else
                 _Bitmap = value
+                If _PicGra IsNot Nothing Then _PicGra.Dispose()
                 _PicGra = System.Drawing.Graphics.FromImage(_Bitmap)
                 Call Update()
             End If
@@ -284,10 +285,13 @@ Public Class Sprite
                         bh = dp.Height
                     End If
 
+                    If _PicGra IsNot Nothing Then _PicGra.Dispose()
+                    If _Bitmap IsNot Nothing Then _Bitmap.Dispose()
                     _Bitmap = New Bitmap(bw, bh)
 
                     _PicGra = Graphics.FromImage(_Bitmap)
                     _PicGra.DrawImage(dp, New Rectangle(0, 0, bw, bh), 0, 0, bw, bh, GraphicsUnit.Pixel, ia)
+                    dp.Dispose()
 
 
                     ' The colour at pixel (1, 1) becomes the transparent key, so the bitmap needs
@@ -328,6 +332,7 @@ Public Class Sprite
             ' With the file names and bitmap all cleared, Update returns at once, and the next
             ' Filename reads its file again, even the one that was loaded last.
             _FilenameB = String.Empty
+            If _PicGra IsNot Nothing Then _PicGra.Dispose()
             If _Bitmap IsNot Nothing Then _Bitmap.Dispose()
             _Bitmap = Nothing
 

@@ -69,6 +69,16 @@ Public Class MainFormTests
             Drop(main, Path.ChangeExtension(bg, ".gif"))
             Assert.Equal(bg, Field(Of Sprite)(main, "Pano").Filename)
             Assert.Equal(ball, Field(Of Sprite)(main, "Pict").Filename)
+            ' A background that fails to load is dropped, and the redraw after settings OK goes on.
+            Dim bad As String = Path.Combine(Path.GetDirectoryName(bg), "text.png")
+            File.WriteAllText(bad, "text")
+            Painted(main)
+            MouseTo(main, P(300, 200))
+            Answer(DialogResult.OK)
+            Drop(main, bad)
+            WhenModal(Sub(f) Field(Of Button)(f, "_btnOK").PerformClick())
+            Run(main, "ShowSetting")
+            Assert.Equal(Color.Green.ToArgb, Painted(main).GetPixel(20, 15).ToArgb)
         End Using
     End Sub
 
@@ -102,6 +112,11 @@ Public Class MainFormTests
         Using main As MainForm = OpenMain()
             Run(main, "useLine")
             Drag(main, P(24, 24), P(60, 100), P(100, 24))
+            ' A right click on the picture once a key has moved it commits no line.
+            Run(main, "MainForm_KeyDown", main, New KeyEventArgs(Keys.Down))
+            MouseTo(main, P(100, 25))
+            Run(main, "PictureBox1_MouseDown", Box(main), New MouseEventArgs(MouseButtons.Right, 1, 100, 25, 0))
+            Run(main, "PictureBox1_MouseUp", Box(main), New MouseEventArgs(MouseButtons.Right, 1, 100, 25, 0))
             Assert.Equal({P(24, 24), P(100, 24)}, Points(Field(Of DrawMap)(main, "Dmap")))
             Dim img As Bitmap = Painted(main)
             Assert.Equal(Color.Yellow.ToArgb, img.GetPixel(70, 24).ToArgb)

@@ -133,6 +133,10 @@ Public Class RuleTests
         FHPsetting.Save()
         FHPsetting.Load()
         Assert.False(FHPsetting.GaidUse)
+        ' A save that fails to serialize keeps the file saved before it.
+        BinaryFileIO.Save(Pens.Red)
+        FHPsetting.Load()
+        Assert.False(FHPsetting.GaidUse)
         FHPsetting.Initialize()
     End Sub
 
