@@ -408,7 +408,7 @@
         Return String.Empty
     End Function
 
-    Public Shared Function IniGaidWight() As Integer
+    Public Shared Function IniGaidWidth() As Integer
         Return 16
     End Function
 
@@ -499,7 +499,7 @@
             _NodeInterval = IniNodeInterval()
             _PictureName = IniPictureName()
             _PanoramaName = IniPanoramaName()
-            _GaidWidth = IniGaidWight()
+            _GaidWidth = IniGaidWidth()
             _Gaidheight = IniGaidHeight()
             _GaidUse = IniGaidUse()
             _PictureNumber = IniPictureNumber()

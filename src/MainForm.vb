@@ -176,7 +176,7 @@ Public Class MainForm
             If OpenD1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Pano.Filename = OpenD1.FileName
                 Pano.Center = True
-                Pano.FxWeight = 320
+                Pano.FxWidth = 320
                 Pano.FxHeight = 240
                 Pano.Fixed = True
                 Pano.Z = 10
@@ -458,7 +458,7 @@ Public Class MainForm
                 Pano.Bitmap = New Bitmap(320, 240)
                 Pano.Clear(FHPsetting.ColorOnScreenBack)
                 Pano.Center = True
-                Pano.FxWeight = 320
+                Pano.FxWidth = 320
                 Pano.FxHeight = 240
                 ' The layer Z values are 10 background, 15 grid, 20 picture, 30 stroke, 35 preview
                 ' and 40 nodes.

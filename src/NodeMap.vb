@@ -409,8 +409,8 @@ Public Class NodeMap
         Try
             ' OnMouse also sets _CatchNode, which the offsets below use as their index.
             If OnMouse() = False Then Return
-            If OnDrug = True Then Return
-            OnDrug = True
+            If OnDrag = True Then Return
+            OnDrag = True
             Dim MP As Point = _Viewport.PointToClient(Cursor.Position)
             ' Offset from the node centre to the cursor, so the node keeps its grab point instead
             ' of jumping to the cursor.
@@ -423,7 +423,7 @@ Public Class NodeMap
     Public Overrides Sub MouseMove()
         Try
             If _CatchNode = -1 Then Return
-            If OnDrug = False Then
+            If OnDrag = False Then
                 Return
             End If
             Dim MP As Point = _Viewport.PointToClient(Cursor.Position)

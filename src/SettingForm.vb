@@ -308,12 +308,12 @@ Public Class SettingForm
         End Try
     End Sub
 
-    Private Sub btnGaidIni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGridIni.Click
+    Private Sub btnGridIni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGridIni.Click
         Try
             ' Assigning values raises change events only when the values differ, so the enable
             ' state and redraw are also called directly.
             chkGaid.Checked = FHPsetting.IniGaidUse
-            numGaidX.Value = FHPsetting.IniGaidWight
+            numGaidX.Value = FHPsetting.IniGaidWidth
             numGaidY.Value = FHPsetting.IniGaidHeight
             ChangeGaidCnt()
             Rewrite()

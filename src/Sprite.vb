@@ -6,7 +6,7 @@ Public Class Sprite
     Implements IComparable
     Protected CsX As Integer
     Protected CsY As Integer
-    Protected OnDrug As Boolean
+    Protected OnDrag As Boolean
     Protected _Viewport As PictureBox
 
     Protected _X As Integer
@@ -26,7 +26,7 @@ Public Class Sprite
     Protected _Fixed As Boolean
     Protected _Center As Boolean
 
-    Protected _BackTry As Boolean
+    Protected _BackTransparent As Boolean
 
     Protected _Pen As Pen
     Protected GrX As Integer
@@ -153,7 +153,7 @@ Public Class Sprite
             Return GrY
         End Get
     End Property
-    Property FxWeight()
+    Property FxWidth()
         Set(ByVal Value)
             If Value < 0 Then Value = 0
             _FxWidth = Value
@@ -189,10 +189,10 @@ Public Class Sprite
 
     Property BackTransparent() As Boolean
         Set(ByVal Value As Boolean)
-            _BackTry = Value
+            _BackTransparent = Value
         End Set
         Get
-            Return _BackTry
+            Return _BackTransparent
         End Get
     End Property
 
@@ -296,7 +296,7 @@ Public Class Sprite
 
                     ' The colour at pixel (1, 1) becomes the transparent key, so the bitmap needs
                     ' at least 2 x 2 pixels.
-                    If _BackTry Then _Bitmap.MakeTransparent(_Bitmap.GetPixel(1, 1))
+                    If _BackTransparent Then _Bitmap.MakeTransparent(_Bitmap.GetPixel(1, 1))
 
 
                 Catch ex As Exception
@@ -388,9 +388,9 @@ Public Class Sprite
         Try
 
             ' Ignored while a drag is already running or the cursor is outside the picture.
-            If Not OnMouse() OrElse OnDrug = True Then Exit Sub
+            If Not OnMouse() OrElse OnDrag = True Then Exit Sub
 
-            OnDrug = True
+            OnDrag = True
 
             Dim Point As Point
             Point = _Viewport.PointToClient(Cursor.Position)
@@ -405,12 +405,12 @@ Public Class Sprite
 
     End Sub
     Public Overridable Sub MouseUp()
-        OnDrug = False
+        OnDrag = False
     End Sub
     Public Overridable Sub MouseMove()
         Try
 
-            If Not OnDrug Then Exit Sub
+            If Not OnDrag Then Exit Sub
 
             Dim Point As Point
 

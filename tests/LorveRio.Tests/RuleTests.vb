@@ -77,7 +77,7 @@ Public Class RuleTests
         Dim box As New PictureBox With {.Width = 640, .Height = 480}
         Dim spr As New Sprite()
         spr.Viewport(box)
-        spr.FxWeight = 320
+        spr.FxWidth = 320
         spr.FxHeight = 240
         spr.Fixed = True
         spr.Filename = file
