@@ -176,8 +176,8 @@ Public Class MainForm
             If OpenD1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Pano.Filename = OpenD1.FileName
                 Pano.Center = True
-                Pano.FxWidth = 320
-                Pano.FxHeight = 240
+                Pano.FxWidth = FHPsetting.ScreenWidth
+                Pano.FxHeight = FHPsetting.ScreenHeight
                 Pano.Fixed = True
                 Pano.Z = 10
                 Canv.change()
@@ -437,8 +437,8 @@ Public Class MainForm
     Private Sub SetCanvas()
         Dim g As Graphics
         Try
-            PictureBox1.Width = 640
-            PictureBox1.Height = 480
+            PictureBox1.Width = FHPsetting.CanvasWidth
+            PictureBox1.Height = FHPsetting.CanvasHeight
 
             PictureBox1.AllowDrop = True
 
@@ -455,11 +455,11 @@ Public Class MainForm
                 Pano = New Sprite
                 Add(Pano)
                 ' These background sizes are repeated in OpenFilePano, so keep the two in step.
-                Pano.Bitmap = New Bitmap(320, 240)
+                Pano.Bitmap = New Bitmap(FHPsetting.ScreenWidth, FHPsetting.ScreenHeight)
                 Pano.Clear(FHPsetting.ColorOnScreenBack)
                 Pano.Center = True
-                Pano.FxWidth = 320
-                Pano.FxHeight = 240
+                Pano.FxWidth = FHPsetting.ScreenWidth
+                Pano.FxHeight = FHPsetting.ScreenHeight
                 ' The layer Z values are 10 background, 15 grid, 20 picture, 30 stroke, 35 preview
                 ' and 40 nodes.
                 Pano.Z = 10
@@ -473,7 +473,7 @@ Public Class MainForm
                 PGrd = New Sprite()
                 Add(PGrd)
                 ' The layer bitmaps are 640x480, the same size as PictureBox1.
-                PGrd.Bitmap = New Bitmap(640, 480)
+                PGrd.Bitmap = New Bitmap(FHPsetting.CanvasWidth, FHPsetting.CanvasHeight)
                 PGrd.GaidX = FHPsetting.GaidWidth
                 PGrd.GaidY = FHPsetting.GaidHeight
                 PGrd.Pen = New Pen(FHPsetting.ColorGaid, 1)
@@ -508,7 +508,7 @@ Public Class MainForm
             If Dmap Is Nothing Then
                 Dmap = New DrawMap()
                 Add(Dmap)
-                Dmap.Bitmap = New Bitmap(640, 480)
+                Dmap.Bitmap = New Bitmap(FHPsetting.CanvasWidth, FHPsetting.CanvasHeight)
                 Dmap.Pen = New Pen(FHPsetting.ColorDrawline, 3)
                 Dmap.Z = 30
             End If
@@ -517,7 +517,7 @@ Public Class MainForm
                 Prev = New Sprite()
                 Add(Prev)
                 Prev.Z = 35
-                Prev.Bitmap = New Bitmap(640, 480)
+                Prev.Bitmap = New Bitmap(FHPsetting.CanvasWidth, FHPsetting.CanvasHeight)
                 Dim wp As New Pen(FHPsetting.ColorDrawline, 3)
                 wp.DashStyle = Drawing2D.DashStyle.Dot
                 Prev.Pen = wp
@@ -526,7 +526,7 @@ Public Class MainForm
             If Nmap Is Nothing Then
                 Nmap = New NodeMap()
                 Add(Nmap)
-                Nmap.Bitmap = New Bitmap(640, 480)
+                Nmap.Bitmap = New Bitmap(FHPsetting.CanvasWidth, FHPsetting.CanvasHeight)
                 Nmap.Pen = New Pen(FHPsetting.ColorNodeLine, 1)
                 Nmap.NodePen = New Pen(FHPsetting.ColorNode, 1)
                 Nmap.Z = 40
