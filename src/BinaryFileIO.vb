@@ -20,8 +20,6 @@ Module BinaryFileIO
         Try
             Dim binfile As String = GetBinaryPath()
 
-            Dim binoutput As Byte() = Nothing
-
             ' Write object to memory
             memstream = New MemoryStream()
             Dim bform As New BinaryFormatter()

@@ -40,8 +40,7 @@ Public Class Canvas
             ' a redraw.
             If _Changed Then
                 _Changed = False
-                Dim ImgGra As Graphics = Nothing
-                ImgGra = Graphics.FromImage(Back)
+                Dim ImgGra As Graphics = Graphics.FromImage(Back)
                 ImgGra.Clear(_BkColor)
                 ' Sprites are painted in sorted order, so later ones cover earlier ones.
                 SprList.Sort()

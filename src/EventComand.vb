@@ -118,8 +118,7 @@ Public Class EventComand
     End Sub
     Private Shared Sub MakeMovePicture(ByRef PreN As Node, ByRef NewN As Node, ByVal time As Integer, ByVal rate As Double)
         Try
-            Dim p As New Point()
-            p = Nothing
+            Dim p As Point
             'ピクチャの移動
             Select Case NewN.Speed
                 ' A Speed of zero or less jumps straight to the target. Otherwise the position is
@@ -192,7 +191,6 @@ Public Class EventComand
         Catch ex As Exception
             LogKit.Write(System.Reflection.MethodBase.GetCurrentMethod, ex.Message)
         End Try
-        Exit Function
     End Function
     Private Shared Sub DivWait(ByVal time As Integer)
         Try

@@ -549,7 +549,7 @@
                             ' range checks as direct assignment. A value of the wrong type throws
                             ' and ends the loop, and the properties not yet set keep their
                             ' defaults.
-                            proper.SetValue(Nothing, CType(myhash(proper.ToString), Object), Nothing)
+                            proper.SetValue(Nothing, myhash(proper.ToString), Nothing)
                         End If
                     End If
                 Next

@@ -341,8 +341,7 @@ Public Class NodeMap
             End If
             Dispose()
             Dim distance As Double = 0
-            Dim Temp As DrawMap.DrawP = Plist(0)
-            Dim BeforePoint As Point = Temp.Point
+            Dim BeforePoint As Point = Plist(0).Point
             ' The first point always becomes node 1, and its StartFlg is ignored.
             Add(BeforePoint, False)
 

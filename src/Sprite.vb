@@ -182,8 +182,7 @@ Public Class Sprite
             _Y = value.Y - _OY
         End Set
         Get
-            Dim Temp As Point = New Point(_X + _OX, _Y + _OY)
-            Return Temp
+            Return New Point(_X + _OX, _Y + _OY)
         End Get
     End Property
 
